@@ -1,0 +1,26 @@
+Imports System.ServiceModel
+
+Imports IntraSell_DLL.FunctionsVars
+Imports IntraSell_Net_Base
+
+Namespace IntraSell_Net_Web_Data
+Module ModuleService
+
+    Public Function GetEndPoint() As System.ServiceModel.EndpointAddress
+        ' WEBORDER_BASEURL must not end in "/". For example, base "X" gives
+        ' "X/API/ServiceWebOrder.asmx".
+        Dim urlString As String = VarValue("WEBORDER_BASEURL") & "/API/ServiceWebOrder.asmx"
+        Dim endpoint As EndpointAddress = New EndpointAddress(urlString)
+        Return endpoint
+    End Function
+
+    Public Function GetClient() As ServiceWebOrders.ServiceWebOrderSoapClient
+        ' The binding and endpoint are built in code, so the address comes from WEBORDER_BASEURL.
+        Dim binding As System.ServiceModel.BasicHttpBinding = New System.ServiceModel.BasicHttpBinding()
+        Dim endpoint As System.ServiceModel.EndpointAddress = GetEndPoint()
+        Dim svc As ServiceWebOrders.ServiceWebOrderSoapClient = New ServiceWebOrders.ServiceWebOrderSoapClient(binding, endpoint)
+        Return svc
+    End Function
+
+End Module
+End Namespace
