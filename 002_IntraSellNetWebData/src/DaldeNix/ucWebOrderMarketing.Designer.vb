@@ -1,4 +1,4 @@
-Namespace DaldeNix
+Namespace IntraSell_Net_Web_Data
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Class ucWebOrderMarketing
     Inherits System.Windows.Forms.UserControl

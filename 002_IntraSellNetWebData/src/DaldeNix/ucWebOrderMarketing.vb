@@ -1,6 +1,6 @@
-Imports BravaTra_DLL.ModuleMessages
+Imports IntraSell_DLL.ModuleMessages
 
-Namespace DaldeNix
+Namespace IntraSell_Net_Web_Data
 Public Class ucWebOrderMarketing
 
 

@@ -40,7 +40,7 @@ Public Class FormExport
                 ' If the Zustellzeit lookup fails, the pop-up still shows, with an empty time
                 ' after the transport method.
                 Try
-                    zustellzeit = intrasell.vorgang.GetVorgangEigenschaft(x.Typ, x.Nummer, "Zustellzeit")
+                    zustellzeit = isell.vorgang.GetVorgangEigenschaft(x.Typ, x.Nummer, "Zustellzeit")
                 Catch ex As Exception
                 End Try
 
@@ -461,6 +461,14 @@ Public Class FormExport
     Private Sub TimerCommands_Tick(sender As Object, e As EventArgs) Handles TimerCommands.Tick, ButtonLive.Click
         Try
             UcMqttSubscriber1.CheckConnection()
+            ToolStripStatusLabelTimerCommands.Text = "Letzte Prüfung für Commands um " & Now
+            ToolStripStatusLabelCommandsCnt.Text = "Commands: " & CommandsCnt
+            TimerCommands.Enabled = False
+            Dim thread As New Thread(Sub()
+                                         commandProcessor.CommandsImport(WEBORDER_MANDANT)
+                                         RaiseEvent CommandProcessorDone()
+                                     End Sub)
+            thread.Start()
         Catch ex As Exception
             HandleAppError(ex, Nothing, True)
         End Try
@@ -523,9 +531,7 @@ Public Class FormExport
             Cursor = Cursors.WaitCursor
 
             Dim service As ServiceWebOrderSoapClient = GetClient()
-            ' Windows file names are case-insensitive, so this reads the ExportMedia.xml written
-            ' above.
-            Dim media As Boolean = service.UploadCatalogMedia(FunctionsVars.VarValue("WEBORDER_MANDANT"), IO.File.ReadAllBytes("exportMedia.xml"))
+            Dim media As Boolean = service.UploadCatalogMedia(FunctionsVars.VarValue("WEBORDER_MANDANT"), IO.File.ReadAllBytes("ExportMedia.xml"))
             If media Then
                 LabelMessages.Text &= "Bilder Daten erfolgreich upgeloadet!"
             Else

@@ -6,8 +6,8 @@ Module ModuleLinks
     Public Function GetWebOrderAdresse(Optional reloadFlag As Boolean = True)
         Dim r = FunctionsVars.VarValue("WEBORDER_BASEURL") & "/" & FunctionsVars.VarValue("WEBORDER_MANDANT") & "/"
         ' Joining adds "/" after the base URL, which may already end in one. This collapses the
-        ' doubled slash.
-        r = r.Replace("//", "/")
+        ' doubled slash and keeps the one after the scheme ("http://").
+        r = r.Replace("//", "/").Replace(":/", "://")
         If reloadFlag Then
             r = r & "?reload=true"
         End If

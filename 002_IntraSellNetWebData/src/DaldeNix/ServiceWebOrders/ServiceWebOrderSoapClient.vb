@@ -3,14 +3,14 @@ Option Explicit On
 
 Imports System
 
-Namespace DaldeNix.ServiceWebOrders
+Namespace IntraSell_Net_Web_Data.ServiceWebOrders
     
     '''<remarks/>
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0")>  _
     Public Class ServiceWebOrderSoapClient
-        Inherits System.ServiceModel.ClientBase(Of DaldeNix.ServiceWebOrders.ServiceWebOrderSoap)
-        Implements DaldeNix.ServiceWebOrders.ServiceWebOrderSoap
+        Inherits System.ServiceModel.ClientBase(Of IntraSell_Net_Web_Data.ServiceWebOrders.ServiceWebOrderSoap)
+        Implements IntraSell_Net_Web_Data.ServiceWebOrders.ServiceWebOrderSoap
         
         ''' <summary>
         ''' Uses the only endpoint for this contract in the configuration file; the base class
@@ -51,7 +51,7 @@ Namespace DaldeNix.ServiceWebOrders
         ''' IntelliSense lists. Callers use the string overload below.
         ''' </summary>
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Public Function ServiceWebOrders_ServiceWebOrderSoap_ListOrders(ByVal request As DaldeNix.ServiceWebOrders.ListOrdersRequest) As DaldeNix.ServiceWebOrders.ListOrdersResponse Implements DaldeNix.ServiceWebOrders.ServiceWebOrderSoap.ListOrders
+        Public Function ServiceWebOrders_ServiceWebOrderSoap_ListOrders(ByVal request As IntraSell_Net_Web_Data.ServiceWebOrders.ListOrdersRequest) As IntraSell_Net_Web_Data.ServiceWebOrders.ListOrdersResponse Implements IntraSell_Net_Web_Data.ServiceWebOrders.ServiceWebOrderSoap.ListOrders
             Return MyBase.Channel.ListOrders(request)
         End Function
         
@@ -60,18 +60,18 @@ Namespace DaldeNix.ServiceWebOrders
         ''' calls through the contract interface and unwraps the result. mandant is sent with every
         ''' call, and the client keeps no state per tenant between calls.
         ''' </summary>
-        Public Function ListOrders(ByVal mandant As String) As DaldeNix.ServiceWebOrders.ArrayOfString
-            Dim inValue As DaldeNix.ServiceWebOrders.ListOrdersRequest = New DaldeNix.ServiceWebOrders.ListOrdersRequest()
-            inValue.Body = New DaldeNix.ServiceWebOrders.ListOrdersRequestBody()
+        Public Function ListOrders(ByVal mandant As String) As IntraSell_Net_Web_Data.ServiceWebOrders.ArrayOfString
+            Dim inValue As IntraSell_Net_Web_Data.ServiceWebOrders.ListOrdersRequest = New IntraSell_Net_Web_Data.ServiceWebOrders.ListOrdersRequest()
+            inValue.Body = New IntraSell_Net_Web_Data.ServiceWebOrders.ListOrdersRequestBody()
             inValue.Body.mandant = mandant
             ' The cast sends the call to the interface member, which maps to the method above. It
             ' does not call back into this overload.
-            Dim retVal As DaldeNix.ServiceWebOrders.ListOrdersResponse = CType(Me,DaldeNix.ServiceWebOrders.ServiceWebOrderSoap).ListOrders(inValue)
+            Dim retVal As IntraSell_Net_Web_Data.ServiceWebOrders.ListOrdersResponse = CType(Me,IntraSell_Net_Web_Data.ServiceWebOrders.ServiceWebOrderSoap).ListOrders(inValue)
             Return retVal.Body.ListOrdersResult
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Public Function GetOrder(ByVal request As DaldeNix.ServiceWebOrders.GetOrderRequest) As DaldeNix.ServiceWebOrders.GetOrderResponse Implements DaldeNix.ServiceWebOrders.ServiceWebOrderSoap.GetOrder
+        Public Function GetOrder(ByVal request As IntraSell_Net_Web_Data.ServiceWebOrders.GetOrderRequest) As IntraSell_Net_Web_Data.ServiceWebOrders.GetOrderResponse Implements IntraSell_Net_Web_Data.ServiceWebOrders.ServiceWebOrderSoap.GetOrder
             Return MyBase.Channel.GetOrder(request)
         End Function
         
@@ -79,16 +79,16 @@ Namespace DaldeNix.ServiceWebOrders
         ''' Returns the service's string unchanged; nothing is parsed here.
         ''' </summary>
         Public Function GetOrder(ByVal mandant As String, ByVal filename As String) As String
-            Dim inValue As DaldeNix.ServiceWebOrders.GetOrderRequest = New DaldeNix.ServiceWebOrders.GetOrderRequest()
-            inValue.Body = New DaldeNix.ServiceWebOrders.GetOrderRequestBody()
+            Dim inValue As IntraSell_Net_Web_Data.ServiceWebOrders.GetOrderRequest = New IntraSell_Net_Web_Data.ServiceWebOrders.GetOrderRequest()
+            inValue.Body = New IntraSell_Net_Web_Data.ServiceWebOrders.GetOrderRequestBody()
             inValue.Body.mandant = mandant
             inValue.Body.filename = filename
-            Dim retVal As DaldeNix.ServiceWebOrders.GetOrderResponse = CType(Me,DaldeNix.ServiceWebOrders.ServiceWebOrderSoap).GetOrder(inValue)
+            Dim retVal As IntraSell_Net_Web_Data.ServiceWebOrders.GetOrderResponse = CType(Me,IntraSell_Net_Web_Data.ServiceWebOrders.ServiceWebOrderSoap).GetOrder(inValue)
             Return retVal.Body.GetOrderResult
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Public Function ConfirmOrder(ByVal request As DaldeNix.ServiceWebOrders.ConfirmOrderRequest) As DaldeNix.ServiceWebOrders.ConfirmOrderResponse Implements DaldeNix.ServiceWebOrders.ServiceWebOrderSoap.ConfirmOrder
+        Public Function ConfirmOrder(ByVal request As IntraSell_Net_Web_Data.ServiceWebOrders.ConfirmOrderRequest) As IntraSell_Net_Web_Data.ServiceWebOrders.ConfirmOrderResponse Implements IntraSell_Net_Web_Data.ServiceWebOrders.ServiceWebOrderSoap.ConfirmOrder
             Return MyBase.Channel.ConfirmOrder(request)
         End Function
         
@@ -97,31 +97,31 @@ Namespace DaldeNix.ServiceWebOrders
         ''' instead of returning False.
         ''' </summary>
         Public Function ConfirmOrder(ByVal mandant As String, ByVal filename As String, ByVal info As String) As Boolean
-            Dim inValue As DaldeNix.ServiceWebOrders.ConfirmOrderRequest = New DaldeNix.ServiceWebOrders.ConfirmOrderRequest()
-            inValue.Body = New DaldeNix.ServiceWebOrders.ConfirmOrderRequestBody()
+            Dim inValue As IntraSell_Net_Web_Data.ServiceWebOrders.ConfirmOrderRequest = New IntraSell_Net_Web_Data.ServiceWebOrders.ConfirmOrderRequest()
+            inValue.Body = New IntraSell_Net_Web_Data.ServiceWebOrders.ConfirmOrderRequestBody()
             inValue.Body.mandant = mandant
             inValue.Body.filename = filename
             inValue.Body.info = info
-            Dim retVal As DaldeNix.ServiceWebOrders.ConfirmOrderResponse = CType(Me,DaldeNix.ServiceWebOrders.ServiceWebOrderSoap).ConfirmOrder(inValue)
+            Dim retVal As IntraSell_Net_Web_Data.ServiceWebOrders.ConfirmOrderResponse = CType(Me,IntraSell_Net_Web_Data.ServiceWebOrders.ServiceWebOrderSoap).ConfirmOrder(inValue)
             Return retVal.Body.ConfirmOrderResult
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Public Function UploadCatalog(ByVal request As DaldeNix.ServiceWebOrders.UploadCatalogRequest) As DaldeNix.ServiceWebOrders.UploadCatalogResponse Implements DaldeNix.ServiceWebOrders.ServiceWebOrderSoap.UploadCatalog
+        Public Function UploadCatalog(ByVal request As IntraSell_Net_Web_Data.ServiceWebOrders.UploadCatalogRequest) As IntraSell_Net_Web_Data.ServiceWebOrders.UploadCatalogResponse Implements IntraSell_Net_Web_Data.ServiceWebOrders.ServiceWebOrderSoap.UploadCatalog
             Return MyBase.Channel.UploadCatalog(request)
         End Function
         
         Public Function UploadCatalog(ByVal mandant As String, ByVal newCatalog As String) As Boolean
-            Dim inValue As DaldeNix.ServiceWebOrders.UploadCatalogRequest = New DaldeNix.ServiceWebOrders.UploadCatalogRequest()
-            inValue.Body = New DaldeNix.ServiceWebOrders.UploadCatalogRequestBody()
+            Dim inValue As IntraSell_Net_Web_Data.ServiceWebOrders.UploadCatalogRequest = New IntraSell_Net_Web_Data.ServiceWebOrders.UploadCatalogRequest()
+            inValue.Body = New IntraSell_Net_Web_Data.ServiceWebOrders.UploadCatalogRequestBody()
             inValue.Body.mandant = mandant
             inValue.Body.newCatalog = newCatalog
-            Dim retVal As DaldeNix.ServiceWebOrders.UploadCatalogResponse = CType(Me,DaldeNix.ServiceWebOrders.ServiceWebOrderSoap).UploadCatalog(inValue)
+            Dim retVal As IntraSell_Net_Web_Data.ServiceWebOrders.UploadCatalogResponse = CType(Me,IntraSell_Net_Web_Data.ServiceWebOrders.ServiceWebOrderSoap).UploadCatalog(inValue)
             Return retVal.Body.UploadCatalogResult
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Public Function UploadCatalogMedia(ByVal request As DaldeNix.ServiceWebOrders.UploadCatalogMediaRequest) As DaldeNix.ServiceWebOrders.UploadCatalogMediaResponse Implements DaldeNix.ServiceWebOrders.ServiceWebOrderSoap.UploadCatalogMedia
+        Public Function UploadCatalogMedia(ByVal request As IntraSell_Net_Web_Data.ServiceWebOrders.UploadCatalogMediaRequest) As IntraSell_Net_Web_Data.ServiceWebOrders.UploadCatalogMediaResponse Implements IntraSell_Net_Web_Data.ServiceWebOrders.ServiceWebOrderSoap.UploadCatalogMedia
             Return MyBase.Channel.UploadCatalogMedia(request)
         End Function
         
@@ -130,11 +130,11 @@ Namespace DaldeNix.ServiceWebOrders
         ''' characters. A 300 KB image adds about 100 KB to the message.
         ''' </summary>
         Public Function UploadCatalogMedia(ByVal mandant As String, ByVal newCatalog() As Byte) As Boolean
-            Dim inValue As DaldeNix.ServiceWebOrders.UploadCatalogMediaRequest = New DaldeNix.ServiceWebOrders.UploadCatalogMediaRequest()
-            inValue.Body = New DaldeNix.ServiceWebOrders.UploadCatalogMediaRequestBody()
+            Dim inValue As IntraSell_Net_Web_Data.ServiceWebOrders.UploadCatalogMediaRequest = New IntraSell_Net_Web_Data.ServiceWebOrders.UploadCatalogMediaRequest()
+            inValue.Body = New IntraSell_Net_Web_Data.ServiceWebOrders.UploadCatalogMediaRequestBody()
             inValue.Body.mandant = mandant
             inValue.Body.newCatalog = newCatalog
-            Dim retVal As DaldeNix.ServiceWebOrders.UploadCatalogMediaResponse = CType(Me,DaldeNix.ServiceWebOrders.ServiceWebOrderSoap).UploadCatalogMedia(inValue)
+            Dim retVal As IntraSell_Net_Web_Data.ServiceWebOrders.UploadCatalogMediaResponse = CType(Me,IntraSell_Net_Web_Data.ServiceWebOrders.ServiceWebOrderSoap).UploadCatalogMedia(inValue)
             Return retVal.Body.UploadCatalogMediaResult
         End Function
         
@@ -143,20 +143,20 @@ Namespace DaldeNix.ServiceWebOrders
         ''' implementation, and is reached through the interface cast below.
         ''' </summary>
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Public Function ServiceWebOrders_ServiceWebOrderSoap_ListCommands(ByVal request As DaldeNix.ServiceWebOrders.ListCommandsRequest) As DaldeNix.ServiceWebOrders.ListCommandsResponse Implements DaldeNix.ServiceWebOrders.ServiceWebOrderSoap.ListCommands
+        Public Function ServiceWebOrders_ServiceWebOrderSoap_ListCommands(ByVal request As IntraSell_Net_Web_Data.ServiceWebOrders.ListCommandsRequest) As IntraSell_Net_Web_Data.ServiceWebOrders.ListCommandsResponse Implements IntraSell_Net_Web_Data.ServiceWebOrders.ServiceWebOrderSoap.ListCommands
             Return MyBase.Channel.ListCommands(request)
         End Function
         
-        Public Function ListCommands(ByVal mandant As String) As DaldeNix.ServiceWebOrders.ArrayOfString
-            Dim inValue As DaldeNix.ServiceWebOrders.ListCommandsRequest = New DaldeNix.ServiceWebOrders.ListCommandsRequest()
-            inValue.Body = New DaldeNix.ServiceWebOrders.ListCommandsRequestBody()
+        Public Function ListCommands(ByVal mandant As String) As IntraSell_Net_Web_Data.ServiceWebOrders.ArrayOfString
+            Dim inValue As IntraSell_Net_Web_Data.ServiceWebOrders.ListCommandsRequest = New IntraSell_Net_Web_Data.ServiceWebOrders.ListCommandsRequest()
+            inValue.Body = New IntraSell_Net_Web_Data.ServiceWebOrders.ListCommandsRequestBody()
             inValue.Body.mandant = mandant
-            Dim retVal As DaldeNix.ServiceWebOrders.ListCommandsResponse = CType(Me,DaldeNix.ServiceWebOrders.ServiceWebOrderSoap).ListCommands(inValue)
+            Dim retVal As IntraSell_Net_Web_Data.ServiceWebOrders.ListCommandsResponse = CType(Me,IntraSell_Net_Web_Data.ServiceWebOrders.ServiceWebOrderSoap).ListCommands(inValue)
             Return retVal.Body.ListCommandsResult
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Public Function ConfirmCommandsAccepted(ByVal request As DaldeNix.ServiceWebOrders.ConfirmCommandsAcceptedRequest) As DaldeNix.ServiceWebOrders.ConfirmCommandsAcceptedResponse Implements DaldeNix.ServiceWebOrders.ServiceWebOrderSoap.ConfirmCommandsAccepted
+        Public Function ConfirmCommandsAccepted(ByVal request As IntraSell_Net_Web_Data.ServiceWebOrders.ConfirmCommandsAcceptedRequest) As IntraSell_Net_Web_Data.ServiceWebOrders.ConfirmCommandsAcceptedResponse Implements IntraSell_Net_Web_Data.ServiceWebOrders.ServiceWebOrderSoap.ConfirmCommandsAccepted
             Return MyBase.Channel.ConfirmCommandsAccepted(request)
         End Function
         
@@ -164,17 +164,17 @@ Namespace DaldeNix.ServiceWebOrders
         ''' receivedCommands is sent exactly as given. Nothing here checks it against what
         ''' ListCommands returned.
         ''' </summary>
-        Public Function ConfirmCommandsAccepted(ByVal mandant As String, ByVal receivedCommands As DaldeNix.ServiceWebOrders.ArrayOfString) As Boolean
-            Dim inValue As DaldeNix.ServiceWebOrders.ConfirmCommandsAcceptedRequest = New DaldeNix.ServiceWebOrders.ConfirmCommandsAcceptedRequest()
-            inValue.Body = New DaldeNix.ServiceWebOrders.ConfirmCommandsAcceptedRequestBody()
+        Public Function ConfirmCommandsAccepted(ByVal mandant As String, ByVal receivedCommands As IntraSell_Net_Web_Data.ServiceWebOrders.ArrayOfString) As Boolean
+            Dim inValue As IntraSell_Net_Web_Data.ServiceWebOrders.ConfirmCommandsAcceptedRequest = New IntraSell_Net_Web_Data.ServiceWebOrders.ConfirmCommandsAcceptedRequest()
+            inValue.Body = New IntraSell_Net_Web_Data.ServiceWebOrders.ConfirmCommandsAcceptedRequestBody()
             inValue.Body.mandant = mandant
             inValue.Body.receivedCommands = receivedCommands
-            Dim retVal As DaldeNix.ServiceWebOrders.ConfirmCommandsAcceptedResponse = CType(Me,DaldeNix.ServiceWebOrders.ServiceWebOrderSoap).ConfirmCommandsAccepted(inValue)
+            Dim retVal As IntraSell_Net_Web_Data.ServiceWebOrders.ConfirmCommandsAcceptedResponse = CType(Me,IntraSell_Net_Web_Data.ServiceWebOrders.ServiceWebOrderSoap).ConfirmCommandsAccepted(inValue)
             Return retVal.Body.ConfirmCommandsAcceptedResult
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Public Function UploadFile(ByVal request As DaldeNix.ServiceWebOrders.UploadFileRequest) As DaldeNix.ServiceWebOrders.UploadFileResponse Implements DaldeNix.ServiceWebOrders.ServiceWebOrderSoap.UploadFile
+        Public Function UploadFile(ByVal request As IntraSell_Net_Web_Data.ServiceWebOrders.UploadFileRequest) As IntraSell_Net_Web_Data.ServiceWebOrders.UploadFileResponse Implements IntraSell_Net_Web_Data.ServiceWebOrders.ServiceWebOrderSoap.UploadFile
             Return MyBase.Channel.UploadFile(request)
         End Function
         
@@ -183,12 +183,12 @@ Namespace DaldeNix.ServiceWebOrders
         ''' uploading.
         ''' </summary>
         Public Function UploadFile(ByVal mandant As String, ByVal fileName As String, ByVal fileContent As String) As Boolean
-            Dim inValue As DaldeNix.ServiceWebOrders.UploadFileRequest = New DaldeNix.ServiceWebOrders.UploadFileRequest()
-            inValue.Body = New DaldeNix.ServiceWebOrders.UploadFileRequestBody()
+            Dim inValue As IntraSell_Net_Web_Data.ServiceWebOrders.UploadFileRequest = New IntraSell_Net_Web_Data.ServiceWebOrders.UploadFileRequest()
+            inValue.Body = New IntraSell_Net_Web_Data.ServiceWebOrders.UploadFileRequestBody()
             inValue.Body.mandant = mandant
             inValue.Body.fileName = fileName
             inValue.Body.fileContent = fileContent
-            Dim retVal As DaldeNix.ServiceWebOrders.UploadFileResponse = CType(Me,DaldeNix.ServiceWebOrders.ServiceWebOrderSoap).UploadFile(inValue)
+            Dim retVal As IntraSell_Net_Web_Data.ServiceWebOrders.UploadFileResponse = CType(Me,IntraSell_Net_Web_Data.ServiceWebOrders.ServiceWebOrderSoap).UploadFile(inValue)
             Return retVal.Body.UploadFileResult
         End Function
     End Class
