@@ -43,7 +43,9 @@ Public Class CommandProcessor
             If cnt > 0 Then
                 IntraSell_Net_Base.ModuleLog.Log(cnt & " neue Commands gefunden.")
                 FormExport.CommandsCnt += cnt
-                FormExport.SpeedUpCommandTimer(3000, 5000)
+                ' This worker thread has a default instance of its own, so the open window is asked.
+                Dim form As FormExport = Application.OpenForms.OfType(Of FormExport).First()
+                form.Invoke(Sub() form.SpeedUpCommandTimer(3000, 5000))
                 FormExport.MSG = cnt & " neue Commands gefunden!"
             End If
         Catch ex As Exception
