@@ -1,7 +1,8 @@
 #!/bin/bash
 # Starts what the program and its tests need, each only when it isn't running yet:
 # MariaDB with the schema, mosquitto (broker name mqtt.broker.example -> 127.0.0.1), the web order
-# service stand-in on http://localhost:50579/ (data in run/weborder) and the X display :99.
+# service stand-in on http://localhost:50579/ (data in run/weborder) and the X display :99 with a
+# window manager (openbox), which minimising a window needs.
 set -e
 ROOT="$(cd "$(dirname "${BASH_SOURCE[0]}")/.." && pwd)"
 mkdir -p "$ROOT/run"
@@ -32,3 +33,4 @@ if ! pgrep -f "Xvfb :99" >/dev/null; then
   nohup Xvfb :99 -screen 0 1280x1024x24 > "$ROOT/run/xvfb.log" 2>&1 &
   sleep 1
 fi
+pgrep -x openbox >/dev/null || (DISPLAY=:99 nohup openbox > "$ROOT/run/openbox.log" 2>&1 &)

@@ -42,14 +42,15 @@ Public Module TestEnvironment
     End Function
 
     ''' <summary>
-    ''' Empty tables, the test mandant on the stand-in's base URL, an empty stand-in folder and a
-    ''' new working folder.
+    ''' Empty tables, Aktiv off, the test mandant on the stand-in's base URL, an empty stand-in folder
+    ''' and a new working folder.
     ''' </summary>
     Public Sub Reset()
         For Each table In {"ofvars", "grartikel", "grartikel_kategorien", "grartikel_preise", "grstrassen", "grzahlungsmethode",
                            "ofmitarbeiter", "ofadressen", "buchVorgang", "buchVorgang_artikel"}
             Sql("DELETE FROM " & table)
         Next
+        Call New ClassSettings().Write("WEBORDER_AKTIV", "False")
         SetVarValue("WEBORDER_MANDANT", MANDANT)
         SetVarValue("WEBORDER_BASEURL", ModuleLinks.BASE_URL_TEST)
         If Directory.Exists(StandIn) Then Directory.Delete(StandIn, True)

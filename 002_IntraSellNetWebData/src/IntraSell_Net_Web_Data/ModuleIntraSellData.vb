@@ -158,7 +158,7 @@ Public Module ModuleIntraSellData
             sourceImage = CType(ResizeImage(sourceImage, 640), Bitmap)
             ' The reduced JPEG is written beside the source. 12.png becomes 12_small.png here and
             ' 12_small.jpg below.
-            Dim targetName As String = fileName.Replace(".", "_small.")
+            Dim targetName As String = Path.Combine(Path.GetDirectoryName(fileName), Path.GetFileName(fileName).Replace(".", "_small."))
 
             Dim fi As New FileInfo(fileName)
             Dim ext As String = fi.Extension
@@ -197,9 +197,9 @@ Public Module ModuleIntraSellData
 
     Public Function GetARTIKEL_BILDER_VERZEICHNIS() As String
         Dim s As String = FunctionsVars.VarValue_Default("ARTIKEL_BILDER_VERZEICHNIS", ClassSettings.GetDataPath() & "produktbilder")
-        ' Callers expect the trailing backslash.
-        If Not s.EndsWith("\") Then
-            s += "\"
+        ' Callers expect the trailing separator.
+        If Not s.EndsWith(Path.DirectorySeparatorChar) Then
+            s += Path.DirectorySeparatorChar
         End If
         Return s
     End Function
