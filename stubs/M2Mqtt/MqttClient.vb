@@ -47,13 +47,18 @@ Namespace uPLibrary.Networking.M2Mqtt
             End Get
         End Property
 
-        ''' <summary>Connects (or reconnects) and renews the subscriptions made earlier on this instance.</summary>
+        ''' <summary>
+        ''' Connects (or reconnects) and renews the subscriptions made earlier on this instance.
+        ''' Returns the broker's CONNACK code: 0 when connected; a broker that can't be reached gives
+        ''' 3 (server unavailable). IsConnected tells the outcome.
+        ''' </summary>
         Public Function Connect(clientId As String) As Byte
             SyncLock _connectLock
                 _generation += 1
                 _connected = False
                 CloseSocket()
                 Dim gen As Integer = _generation
+                _clientId = clientId
                 Dim tcp As New TcpClient()
                 Try
                     tcp.Connect(_host, Port)
@@ -67,12 +72,14 @@ Namespace uPLibrary.Networking.M2Mqtt
                     Dim header As Byte
                     Dim data As Byte() = ReadPacket(s, header)
                     If header <> &H20 OrElse data.Length < 2 Then Throw New IOException("MQTT broker sent no CONNACK")
-                    If data(1) <> 0 Then Throw New Exception("MQTT broker refused the connection, return code " & data(1))
+                    If data(1) <> 0 Then
+                        tcp.Close()
+                        Return data(1)
+                    End If
                     tcp.ReceiveTimeout = 0
                     If _subscriptions.Count > 0 Then SendSubscribe(s, _subscriptions)
                     _tcp = tcp
                     _stream = s
-                    _clientId = clientId
                     _pingSent = Nothing
                     SyncLock _qos2Received
                         _qos2Received.Clear()
@@ -83,9 +90,9 @@ Namespace uPLibrary.Networking.M2Mqtt
                     reader.Start()
                     _timer = New Timer(Sub(o) KeepAlive(gen, s), Nothing, 1000, 1000)
                     Return data(1)
-                Catch
+                Catch ex As Exception When TypeOf ex Is SocketException OrElse TypeOf ex Is IOException
                     tcp.Close()
-                    Throw
+                    Return 3
                 End Try
             End SyncLock
         End Function
@@ -96,8 +103,8 @@ Namespace uPLibrary.Networking.M2Mqtt
                 list.Add(New KeyValuePair(Of String, Byte)(topics(i), qosLevels(i)))
             Next
             SyncLock _connectLock
-                If Not _connected Then Throw New InvalidOperationException("MQTT client is not connected")
-                Dim id As UShort = SendSubscribe(_stream, list)
+                ' Without a connection the topics are only kept; the next Connect subscribes them.
+                Dim id As UShort = If(_connected, SendSubscribe(_stream, list), 0US)
                 For Each p In list
                     _subscriptions.RemoveAll(Function(x) x.Key = p.Key)
                     _subscriptions.Add(p)
