@@ -12,14 +12,17 @@ grep -q "mqtt.broker.example" /etc/hosts || echo "127.0.0.1 mqtt.broker.example"
 if ! mariadb-admin ping >/dev/null 2>&1; then
   service mariadb start >/dev/null
 fi
-mariadb -uroot <<SQL
-CREATE DATABASE IF NOT EXISTS intrasell_daten_2 CHARACTER SET utf8mb4;
+# intrasell_daten_2 is the program's database; the tests use intrasell_test.
+for db in intrasell_daten_2 intrasell_test; do
+  mariadb -uroot <<SQL
+CREATE DATABASE IF NOT EXISTS $db CHARACTER SET utf8mb4;
 CREATE USER IF NOT EXISTS 'intrasell'@'localhost' IDENTIFIED BY 'intrasell';
 CREATE USER IF NOT EXISTS 'intrasell'@'127.0.0.1' IDENTIFIED BY 'intrasell';
-GRANT ALL ON intrasell_daten_2.* TO 'intrasell'@'localhost';
-GRANT ALL ON intrasell_daten_2.* TO 'intrasell'@'127.0.0.1';
+GRANT ALL ON $db.* TO 'intrasell'@'localhost';
+GRANT ALL ON $db.* TO 'intrasell'@'127.0.0.1';
 SQL
-mariadb -uroot intrasell_daten_2 < "$ROOT/002_IntraSellNetWebData/db/schema.sql"
+  mariadb -uroot $db < "$ROOT/002_IntraSellNetWebData/db/schema.sql"
+done
 
 pgrep -x mosquitto >/dev/null || mosquitto -d
 

@@ -23,6 +23,10 @@ Public Class CommandTests
         File.WriteAllLines(Path.Combine(StandIn, "commands.txt"), commands)
         app.Run(Sub() Raise(app.Form.TimerCommands, "OnTick"))
         WaitUntil(Function() app.Run(Function() app.Form.TimerCommands.Enabled))
+        TimersOff()
+    End Sub
+
+    Private Sub TimersOff()
         app.Run(Sub()
                     app.Form.TimerCommands.Enabled = False
                     app.Form.TimerDownloadOrders.Enabled = False
@@ -47,10 +51,7 @@ Public Class CommandTests
 
         app.Run(Sub() Raise(app.Form.TimerSlowDownTimerCommands, "OnTick"))
         Assert.Equal({10000, 15000}, app.Run(Function() {app.Form.TimerCommands.Interval, app.Form.TimerDownloadOrders.Interval}))
-        app.Run(Sub()
-                    app.Form.TimerCommands.Enabled = False
-                    app.Form.TimerDownloadOrders.Enabled = False
-                End Sub)
+        TimersOff()
     End Sub
 
     <Fact>

@@ -42,15 +42,17 @@ Public Module TestEnvironment
     End Function
 
     ''' <summary>
-    ''' Empty tables, Aktiv off, the test mandant on the stand-in's base URL, an empty stand-in folder
+    ''' The test database (intrasell_test) with empty tables, Aktiv off, the test mandant on the stand-in's base URL, an empty stand-in folder
     ''' and a new working folder.
     ''' </summary>
     Public Sub Reset()
+        Dim settings As New ClassSettings
+        settings.Write("intrasell_daten_2_ConnectionString", settings.Read("intrasell_daten_2_ConnectionString").Replace("=intrasell_daten_2;", "=intrasell_test;"))
+        settings.Write("WEBORDER_AKTIV", "False")
         For Each table In {"ofvars", "grartikel", "grartikel_kategorien", "grartikel_preise", "grstrassen", "grzahlungsmethode",
                            "ofmitarbeiter", "ofadressen", "buchVorgang", "buchVorgang_artikel"}
             Sql("DELETE FROM " & table)
         Next
-        Call New ClassSettings().Write("WEBORDER_AKTIV", "False")
         SetVarValue("WEBORDER_MANDANT", MANDANT)
         SetVarValue("WEBORDER_BASEURL", ModuleLinks.BASE_URL_TEST)
         If Directory.Exists(StandIn) Then Directory.Delete(StandIn, True)
