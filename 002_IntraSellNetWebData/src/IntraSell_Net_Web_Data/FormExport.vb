@@ -456,7 +456,8 @@ Public Class FormExport
     End Sub
 
     ''' <summary>
-    ''' Also handles ButtonLive.Click, so switching to Live also checks the MQTT connection.
+    ''' Checks the MQTT connection and starts a command import the way TimerDownload_Tick starts
+    ''' the order import. Also handles ButtonLive.Click, so switching to Live does both as well.
     ''' </summary>
     Private Sub TimerCommands_Tick(sender As Object, e As EventArgs) Handles TimerCommands.Tick, ButtonLive.Click
         Try
