@@ -52,17 +52,23 @@ Public Module FunctionsVars
     End Function
 
     ''' <summary>
-    ''' Empty text when the variable is missing.
+    ''' The stored value, Nothing when the variable is missing.
     ''' </summary>
-    Public Function VarValue(name As String) As String
+    Private Function StoredValue(name As String) As String
         Dim tab As DataTable = OpenRecordsetInMemory(VarCommand("SELECT Wert FROM ofvars WHERE Name = @Name", name))
-        If tab Is Nothing OrElse tab.Rows.Count = 0 Then Return ""
+        If tab Is Nothing OrElse tab.Rows.Count = 0 Then Return Nothing
         Return tab.Rows(0)("Wert").ToString
     End Function
 
+    ''' <summary>
+    ''' Empty text when the variable is missing.
+    ''' </summary>
+    Public Function VarValue(name As String) As String
+        Return If(StoredValue(name), "")
+    End Function
+
     Public Function ExistsVarValue(name As String) As Boolean
-        Dim tab As DataTable = OpenRecordsetInMemory(VarCommand("SELECT Wert FROM ofvars WHERE Name = @Name", name))
-        Return tab IsNot Nothing AndAlso tab.Rows.Count > 0
+        Return StoredValue(name) IsNot Nothing
     End Function
 
     Public Sub SetVarValue(name As String, value As String)
@@ -75,7 +81,8 @@ Public Module FunctionsVars
     ''' The stored value; when there is none, the default is stored and returned.
     ''' </summary>
     Public Function VarValue_Default(name As String, defaultValue As String) As String
-        If ExistsVarValue(name) Then Return VarValue(name)
+        Dim value As String = StoredValue(name)
+        If value IsNot Nothing Then Return value
         SetVarValue(name, defaultValue)
         Return defaultValue
     End Function
