@@ -77,6 +77,8 @@ Public Class ucMqttSubscriber
                 Call Connect()
             ElseIf Not client.IsConnected Then
                 client.Connect(client.ClientId)
+                ' The new connection starts a clean session, so the topic is subscribed again.
+                If client.IsConnected Then client.Subscribe(New String() {_Topic}, New Byte() {MqttMsgBase.QOS_LEVEL_AT_LEAST_ONCE})
             End If
         Catch ex As Exception
             Call HandleAppError(ex, Nothing, True)

@@ -16,7 +16,6 @@ Namespace uPLibrary.Networking.M2Mqtt
         Private ReadOnly _host As String
         Private ReadOnly _connectLock As New Object()
         Private ReadOnly _sendLock As New Object()
-        Private ReadOnly _subscriptions As New List(Of KeyValuePair(Of String, Byte))
         Private ReadOnly _qos2Received As New HashSet(Of Integer)
         Private _tcp As TcpClient
         Private _stream As NetworkStream
@@ -48,9 +47,9 @@ Namespace uPLibrary.Networking.M2Mqtt
         End Property
 
         ''' <summary>
-        ''' Connects (or reconnects) and renews the subscriptions made earlier on this instance.
-        ''' Returns the broker's CONNACK code: 0 when connected; a broker that can't be reached gives
-        ''' 3 (server unavailable). IsConnected tells the outcome.
+        ''' Connects (or reconnects) with a clean session: the broker keeps no subscriptions from an
+        ''' earlier connection. Returns the broker's CONNACK code: 0 when connected; a broker that
+        ''' can't be reached gives 3 (server unavailable). IsConnected tells the outcome.
         ''' </summary>
         Public Function Connect(clientId As String) As Byte
             SyncLock _connectLock
@@ -77,7 +76,6 @@ Namespace uPLibrary.Networking.M2Mqtt
                         Return data(1)
                     End If
                     tcp.ReceiveTimeout = 0
-                    If _subscriptions.Count > 0 Then SendSubscribe(s, _subscriptions)
                     _tcp = tcp
                     _stream = s
                     _pingSent = Nothing
@@ -103,13 +101,8 @@ Namespace uPLibrary.Networking.M2Mqtt
                 list.Add(New KeyValuePair(Of String, Byte)(topics(i), qosLevels(i)))
             Next
             SyncLock _connectLock
-                ' Without a connection the topics are only kept; the next Connect subscribes them.
-                Dim id As UShort = If(_connected, SendSubscribe(_stream, list), 0US)
-                For Each p In list
-                    _subscriptions.RemoveAll(Function(x) x.Key = p.Key)
-                    _subscriptions.Add(p)
-                Next
-                Return id
+                If Not _connected Then Throw New IOException("MQTT client is not connected")
+                Return SendSubscribe(_stream, list)
             End SyncLock
         End Function
 

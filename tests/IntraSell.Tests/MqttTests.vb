@@ -11,21 +11,43 @@ Public Class MqttTests
         Reset()
     End Sub
 
-    Private Shared Sub Publish(topic As String, message As String)
-        Using publisher = Process.Start(New ProcessStartInfo("mosquitto_pub", $"-h 127.0.0.1 -q 1 -t {topic} -m ""{message}""") With {.UseShellExecute = False})
-            publisher.WaitForExit()
+    Private Shared Sub Run(program As String, arguments As String)
+        Using p = Process.Start(New ProcessStartInfo(program, arguments) With {.UseShellExecute = False})
+            p.WaitForExit()
         End Using
+    End Sub
+
+    Private Shared Sub Publish(topic As String, message As String)
+        Run("mosquitto_pub", $"-h 127.0.0.1 -q 1 -t {topic} -m ""{message}""")
+    End Sub
+
+    ''' <summary>
+    ''' Stops the broker, lets the check find the connection lost (red), starts the broker again and
+    ''' lets the check reconnect (light green).
+    ''' </summary>
+    Private Shared Sub RestartBroker(checkConnection As Func(Of Color))
+        Run("pkill", "-x mosquitto")
+        WaitUntil(Function() checkConnection() = Color.Red)
+        Run("mosquitto", "-d")
+        WaitUntil(Function() checkConnection() = Color.LightGreen)
     End Sub
 
     <Fact>
     Public Sub ProgramRunsAPublishedCommandAndShowsTheConnection()
         Sql("INSERT INTO buchVorgang (Typ, Nummer, Woher, KundNr) VALUES ('AU', 1, 'WebOrder:orderid:m.xml', 1)")
+        Publish(MANDANT & "/commands/new", "TischWechseln;m.xml")
         Publish(MANDANT & "/commands/new", "TischWechseln;m.xml;9")
         WaitUntil(Function() FirstRow("SELECT KundNr FROM buchVorgang") = "9")
         Assert.Equal("TischWechseln;m.xml;9", app.Run(Function() app.Form.UcMqttSubscriber1.LabelMessage.Text))
+        ' The command without a table fails and is logged, and the program goes on.
+        WaitUntil(Function() File.ReadAllText("WebOrder.log").Contains("IndexOutOfRangeException"))
 
-        app.Run(Sub() app.Form.UcMqttSubscriber1.CheckConnection())
-        Assert.Equal(Color.LightGreen, app.Run(Function() app.Form.UcMqttSubscriber1.LabelConnected.BackColor))
+        RestartBroker(Function() app.Run(Function()
+                                             app.Form.UcMqttSubscriber1.CheckConnection()
+                                             Return app.Form.UcMqttSubscriber1.LabelConnected.BackColor
+                                         End Function))
+        Publish(MANDANT & "/commands/new", "TischWechseln;m.xml;4")
+        WaitUntil(Function() FirstRow("SELECT KundNr FROM buchVorgang") = "4")
     End Sub
 
     <Fact>
@@ -45,6 +67,13 @@ Public Class MqttTests
             Assert.Equal(Color.LightGreen, app.Run(Function() subscriber.LabelConnected.BackColor))
             Publish(MANDANT & "/library", "Hallo")
             WaitUntil(Function() received.Contains("Hallo"))
+
+            RestartBroker(Function() app.Run(Function()
+                                                 subscriber.CheckConnection()
+                                                 Return subscriber.LabelConnected.BackColor
+                                             End Function))
+            Publish(MANDANT & "/library", "Wieder da")
+            WaitUntil(Function() received.Contains("Wieder da"))
         Finally
             app.Run(Sub() subscriber.FindForm().Close())
         End Try

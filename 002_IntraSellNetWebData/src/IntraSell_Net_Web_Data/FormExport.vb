@@ -110,7 +110,11 @@ Public Class FormExport
     End Sub
 
     Private Sub NewCommandDetected(command As String)
-        commandProcessor.ExecuteCommand(command)
+        Try
+            commandProcessor.ExecuteCommand(command)
+        Catch ex As Exception
+            HandleAppError(ex, Nothing, True)
+        End Try
     End Sub
 
     ''' <summary>

@@ -11,6 +11,7 @@ Namespace IntraSell_Net_Web_Data
 Public Class ucMqttSubscriber
     Public Event NewCommandDetected(command As String)
     Dim client As MqttClient
+    Dim topic As String
 
     Public Sub New()
         Try
@@ -26,7 +27,8 @@ Public Class ucMqttSubscriber
             WriteLog("MQTT Connect mandant " & mandant)
             ' The topic is built from the mandant, e.g. mandant "A1" subscribes to
             ' "A1/commands/new".
-            client = CreateClient(mandant, mandant & "/commands/new")
+            topic = mandant & "/commands/new"
+            client = CreateClient(mandant, topic)
             AddHandler client.MqttMsgPublishReceived, AddressOf GotNewCommand
         Catch ex As Exception
             HandleAppError(ex)
@@ -34,13 +36,15 @@ Public Class ucMqttSubscriber
     End Sub
 
     ''' <summary>
-    ''' Reconnects with the same client ID, then sets the indicator: light green when connected, red
-    ''' otherwise. Invoke lets this be called from any thread.
+    ''' Reconnects with the same client ID and subscribes the topic again (the new connection starts
+    ''' a clean session), then sets the indicator: light green when connected, red otherwise. Invoke
+    ''' lets this be called from any thread.
     ''' </summary>
     Public Sub CheckConnection()
         Try
             If Not client.IsConnected Then
                 client.Connect(client.ClientId)
+                If client.IsConnected Then client.Subscribe(New String() {topic}, New Byte() {MqttMsgBase.QOS_LEVEL_EXACTLY_ONCE})
             End If
             Me.Invoke(Sub()
                           If client.IsConnected Then
