@@ -55,8 +55,10 @@ Public Class CommandTests
     End Sub
 
     <Fact>
-    Public Sub ReportCommandsWithoutUsableArgumentsAndUnknownCommands()
-        CommandTimerTick("ErstelleUmsatzbericht;gestern;morgen", "ErstelleTagesberichtMitarbeiter", "Unbekannt;1")
+    Public Sub CommandsWithoutUsableArgumentsAndUnknownCommands()
+        CommandTimerTick("TischWechseln;v.xml", "TischWechseln; ;9", "ErstelleUmsatzbericht;gestern;morgen", "ErstelleTagesberichtMitarbeiter", "Unbekannt;1")
+
+        Assert.Equal(0, Query("SELECT * FROM buchVorgang WHERE KundNr IS NOT NULL").Rows.Count)
 
         Dim umsatz = StandInText("files/umsatzbericht.html")
         Assert.Contains($"<th>Summe</th><th>2</th><th>{14.5D:N2}</th>", umsatz)

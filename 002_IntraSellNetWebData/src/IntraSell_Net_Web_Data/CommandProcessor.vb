@@ -18,6 +18,7 @@ Public Class CommandProcessor
     Event OrderFuerFileNotFound(filename As String)
 
     Public Sub CommandsImport(mandant As String)
+        Dim started As Boolean = False
         Try
             Me.WEBORDER_MANDANT = mandant
             ' Skips this poll while an earlier import or a Vorgang command is still running;
@@ -27,6 +28,7 @@ Public Class CommandProcessor
             End If
 
             CommandImporting = True
+            started = True
             IntraSell_Net_Base.ModuleLog.Log("Prüfe für neue Commands.")
 
             Dim client As ServiceWebOrderSoapClient = GetClient()
@@ -36,8 +38,13 @@ Public Class CommandProcessor
 
             client.ConfirmCommandsAccepted(mandant, cmds)
             Dim cnt As Integer = 0
+            ' The batch is already confirmed, so a command that fails is logged and the rest still run.
             For Each command As String In cmds
-                ExecuteCommand(command)
+                Try
+                    ExecuteCommand(command)
+                Catch ex As Exception
+                    IntraSell_Net_Base.ModuleLog.Log("Fehler in Command " & command & " " & ex.Message)
+                End Try
                 cnt += 1
             Next
             If cnt > 0 Then
@@ -52,8 +59,8 @@ Public Class CommandProcessor
             IntraSell_Net_Base.ModuleLog.Log("Fehler in CommandsImport " & ex.Message)
         Finally
             ' Also runs after the early Returns for an empty command list, so importing is never
-            ' left stuck on.
-            Me.CommandImporting = False
+            ' left stuck on; a poll skipped above leaves the running import's flag alone.
+            If started Then Me.CommandImporting = False
         End Try
 
     End Sub
@@ -72,8 +79,7 @@ Public Class CommandProcessor
             Case WebOrderCommands.ErstelleTagesberichtMitarbeiter.ToString.ToLower
                 ErstelleTagesberichtMitarbeiter(command)
             Case WebOrderCommands.IHStornieren.ToString.ToLower
-                ' A command without a second field throws here; CommandsImport catches it and the
-                ' rest of the batch is not run.
+                ' A command without a second field throws here; the caller logs it and goes on.
                 Dim filename As String = command.Split(";")(1)
                 RequestIntraSellCommand(IntraSellCommands.IHStornieren, filename)
             Case WebOrderCommands.VRechnungAusdr.ToString.ToLower
@@ -180,12 +186,12 @@ Public Class CommandProcessor
         filename = Trim(filename)
         WriteLog("GetVorgangForCommand Filename:" & filename)
         Try
-            ' Woher is matched as a substring; a % or _ inside filename also acts as a LIKE
-            ' wildcard.
+            ' Woher of an imported order ends in ":orderid:" and its file name; a % or _ inside
+            ' filename also acts as a LIKE wildcard.
             Dim sql As String = "Select typ, nummer  from buchVorgang where Woher like @Filename"
             WriteLog(sql)
             Dim cmd As New MySql.Data.MySqlClient.MySqlCommand(sql)
-            cmd.Parameters.AddWithValue("Filename", "%" & filename & "%")
+            cmd.Parameters.AddWithValue("Filename", "%:orderid:" & filename)
             Dim tab As DataTable = OpenRecordsetInMemory(cmd)
             ' The event fires only when no table comes back, not when the table has zero rows.
             If tab Is Nothing Then
