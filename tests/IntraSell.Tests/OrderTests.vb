@@ -14,22 +14,24 @@ Public Class OrderTests
     End Sub
 
     ''' <summary>
-    ''' Two ticks of the order timer, each waited for: the first run of a new window only clears
-    ''' the Importing flag. The timer is off afterwards.
+    ''' One tick of the order timer, waited for. The timer is off afterwards.
     ''' </summary>
-    Private Sub OrderTimerTicks()
-        For i = 1 To 2
-            app.Run(Sub() Raise(app.Form.TimerDownloadOrders, "OnTick"))
-            WaitUntil(Function() app.Run(Function() app.Form.TimerDownloadOrders.Enabled))
-            app.Run(Sub() app.Form.TimerDownloadOrders.Enabled = False)
-        Next
+    Private Sub OrderTimerTick()
+        app.Run(Sub() Raise(app.Form.TimerDownloadOrders, "OnTick"))
+        WaitUntil(Function() app.Run(Function() app.Form.TimerDownloadOrders.Enabled))
+        app.Run(Sub() app.Form.TimerDownloadOrders.Enabled = False)
     End Sub
 
     <Fact>
     Public Sub OrderFileAtTheServiceIsImportedWithItsLinesAndConfirmed()
         PutOrder("o1.xml", "Zustellung", "<ArtNr>10</ArtNr><Bezeichnung>Pizza</Bezeichnung><Stk>2</Stk><Preis>8.5</Preis>",
                  "<ArtNr>12</ArtNr><Bezeichnung>Cola</Bezeichnung><Stk>1</Stk><Preis>2.2</Preis>")
-        OrderTimerTicks()
+        ' A call while a run is in progress leaves the order and that run's flag alone.
+        Dim running As New OrderProcessor With {.Importing = True}
+        running.OrdersImport(MANDANT)
+        Assert.True(running.Importing)
+        Assert.False(File.Exists("o1.xml"))
+        OrderTimerTick()
 
         Dim order = Query("SELECT Typ, Nummer, Woher, TransportMethode, Zustellzeit, Summe FROM buchVorgang").Rows.Cast(Of DataRow).Single()
         Assert.Equal({"AU", 1, "WebOrder:orderid:o1.xml", "Zustellung", "18:30", 19.2D}, order.ItemArray)
@@ -44,7 +46,7 @@ Public Class OrderTests
     Public Sub BrokenOrderFileIsRenamedAndEndsThatRun()
         PutOrder("b.xml", "Abholung", "<ArtNr>10</ArtNr><Stk>1</Stk><Preis>1</Preis>")
         File.WriteAllText(Path.Combine(StandIn, "orders", "a.xml"), "keine Bestellung")
-        OrderTimerTicks()
+        OrderTimerTick()
 
         Assert.True(File.Exists("a_error_import.xml"))
         Assert.False(File.Exists("a.xml"))

@@ -7,18 +7,19 @@ Namespace IntraSell_Net_Web_Data
 
 Public Class OrderProcessor
     ''' <summary>
-    ''' Starts as True, so OrdersImport does nothing until the flag has been set to False.
+    ''' True while a run of OrdersImport is in progress.
     ''' </summary>
-    Public Property Importing As Boolean = True
+    Public Property Importing As Boolean = False
 
     Private svs As ServiceWebOrders.ServiceWebOrderSoapClient
 
     ''' <summary>
     ''' Fetches each listed order not yet on disk, imports it, marks it "Importiert" and queues it
     ''' for display. Importing guards against overlapping runs and is reset in Finally, even on
-    ''' failure.
+    ''' failure, by the run that set it.
     ''' </summary>
     Sub OrdersImport(mandant As Object)
+        Dim started As Boolean = False
         Try
             Log("Prüfe für neue Orders.")
             If Importing Then
@@ -26,6 +27,7 @@ Public Class OrderProcessor
                 Return
             End If
             Importing = True
+            started = True
             ' The SOAP client is created once and reused by later runs.
             If svs Is Nothing Then
                 svs = GetClient()
@@ -84,7 +86,7 @@ Public Class OrderProcessor
         Catch ex As Exception
             HandleAppError(ex, "Fehler in OrdersImport")
         Finally
-            Importing = False
+            If started Then Importing = False
         End Try
     End Sub
 
