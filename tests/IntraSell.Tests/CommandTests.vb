@@ -51,7 +51,7 @@ Public Class CommandTests
 
         app.Run(Sub() Raise(app.Form.TimerSlowDownTimerCommands, "OnTick"))
         Assert.Equal({10000, 15000}, app.Run(Function() {app.Form.TimerCommands.Interval, app.Form.TimerDownloadOrders.Interval}))
-        TimersOff()
+        Assert.Equal({False, False}, app.Run(Function() {app.Form.TimerCommands.Enabled, app.Form.TimerDownloadOrders.Enabled}))
     End Sub
 
     <Fact>

@@ -267,6 +267,7 @@ Public Class FormExport
             orderProcessor.OrdersImport(WEBORDER_MANDANT)
             LabelHilfe.Text = "Fertig"
         Catch ex As Exception
+            HandleAppError(ex, Nothing, False)
 
         Finally
             Cursor = Cursors.Default
@@ -591,13 +592,14 @@ Public Class FormExport
         ' writing a log line on every call.
         If timer.Interval = intervall Then Exit Sub
         WriteLog($"SpeedUpTimer auf {intervall} Millisekunden")
-        ' Stop/Start restarts the countdown with the new interval. The timer always ends enabled,
-        ' whatever its state before.
+        ' Stop/Start restarts the countdown with the new interval. A timer that is off (import
+        ' running, system not active) stays off.
+        Dim enabled As Boolean = timer.Enabled
         timer.Enabled = False
         timer.Stop()
         timer.Interval = intervall
-        timer.Start()
-        timer.Enabled = True
+        If enabled Then timer.Start()
+        timer.Enabled = enabled
 
     End Sub
 
