@@ -32,7 +32,7 @@ Module Program
 
     Private Async Function HandleAsync(ctx As HttpListenerContext) As Task
         Try
-            Dim p = Regex.Replace(ctx.Request.Url.AbsolutePath, "/{2,}", "/").ToLowerInvariant()
+            Dim p = ctx.Request.Url.AbsolutePath.ToLowerInvariant()
             If p = "/api/serviceweborder.asmx" AndAlso ctx.Request.HttpMethod = "POST" Then
                 HandleSoap(ctx)
             ElseIf p = "/websocket/echo.ashx" AndAlso ctx.Request.IsWebSocketRequest Then

@@ -7,9 +7,9 @@ Namespace IntraSell_Net_Web_Data
 Module ModuleService
 
     Public Function GetEndPoint() As System.ServiceModel.EndpointAddress
-        ' WEBORDER_BASEURL must not end in "/". For example, base "X" gives
+        ' WEBORDER_BASEURL ends in "/", as both constants do. For example, base "X/" gives
         ' "X/API/ServiceWebOrder.asmx".
-        Dim urlString As String = VarValue("WEBORDER_BASEURL") & "/API/ServiceWebOrder.asmx"
+        Dim urlString As String = VarValue("WEBORDER_BASEURL") & "API/ServiceWebOrder.asmx"
         Dim endpoint As EndpointAddress = New EndpointAddress(urlString)
         Return endpoint
     End Function
