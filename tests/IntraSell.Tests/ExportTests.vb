@@ -48,7 +48,8 @@ Public Class ExportTests
 
     <Fact>
     Public Sub ProductImagesAreResizedReportedOrSkippedAndUploaded()
-        Dim folder = ClassSettings.GetDataPath() & "produktbilder"
+        Dim folder = ClassSettings.GetDataPath() & "produkt.bilder"
+        SetVarValue("ARTIKEL_BILDER_VERZEICHNIS", folder)
         Directory.CreateDirectory(folder)
         Try
             Using big As New Bitmap(1280, 960), noise As New Bitmap(600, 600), small As New Bitmap(20, 20)

@@ -155,7 +155,9 @@ Public Module ModuleIntraSellData
         Dim sourceImage As Bitmap = New Bitmap(fileName)
 
         If sourceImage.Width > 640 Or sourceImage.Height > 640 Then
+            Dim original As Bitmap = sourceImage
             sourceImage = CType(ResizeImage(sourceImage, 640), Bitmap)
+            original.Dispose()
             ' The reduced JPEG is written beside the source. 12.png becomes 12_small.png here and
             ' 12_small.jpg below.
             Dim targetName As String = Path.Combine(Path.GetDirectoryName(fileName), Path.GetFileName(fileName).Replace(".", "_small."))
@@ -163,12 +165,14 @@ Public Module ModuleIntraSellData
             Dim fi As New FileInfo(fileName)
             Dim ext As String = fi.Extension
 
-            targetName = targetName.Replace(fi.Extension, ".jpg")
+            targetName = Path.ChangeExtension(targetName, ".jpg")
 
             sourceImage.Save(targetName, ImageFormat.Jpeg)
+            sourceImage.Dispose()
 
             Return ConvertFileToBase64(targetName)
         Else
+            sourceImage.Dispose()
 
             Return ConvertFileToBase64(fileName)
         End If
