@@ -27,11 +27,11 @@ Public Class FormWebSocketTest
         lastMessage = msg
     End Sub
 
-    Private Sub ButtonSend_Click(sender As Object, e As EventArgs) Handles ButtonSend.Click
+    Private Async Sub ButtonSend_Click(sender As Object, e As EventArgs) Handles ButtonSend.Click
         Try
 
             Dim buffer = New ArraySegment(Of Byte)(Encoding.UTF8.GetBytes(TextBox1.Text))
-            client.SendAsync(buffer, WebSocketMessageType.Text, True, CancellationToken.None)
+            Await client.SendAsync(buffer, WebSocketMessageType.Text, True, CancellationToken.None)
 
         Catch ex As Exception
             WriteLog(ex)
