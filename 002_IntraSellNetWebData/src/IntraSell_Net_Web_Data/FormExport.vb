@@ -598,7 +598,6 @@ Public Class FormExport
         timer.Enabled = False
         timer.Stop()
         timer.Interval = intervall
-        If enabled Then timer.Start()
         timer.Enabled = enabled
 
     End Sub

@@ -162,9 +162,6 @@ Public Module ModuleIntraSellData
             ' 12_small.jpg below.
             Dim targetName As String = Path.Combine(Path.GetDirectoryName(fileName), Path.GetFileName(fileName).Replace(".", "_small."))
 
-            Dim fi As New FileInfo(fileName)
-            Dim ext As String = fi.Extension
-
             targetName = Path.ChangeExtension(targetName, ".jpg")
 
             sourceImage.Save(targetName, ImageFormat.Jpeg)
