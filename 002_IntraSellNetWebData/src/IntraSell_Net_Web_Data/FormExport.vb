@@ -305,17 +305,17 @@ Public Class FormExport
         End If
     End Sub
     ''' <summary>
-    ''' Bound to Validated, not TextChanged, so the value is saved once, when focus leaves the box.
+    ''' Saves the value once, when focus leaves the box.
     ''' </summary>
-    Private Sub TextBoxMandant_TextChanged(sender As Object, e As EventArgs) Handles TextBoxMandant.Validated
+    Private Sub TextBoxMandant_Validated(sender As Object, e As EventArgs) Handles TextBoxMandant.Validated
         FunctionsVars.SetVarValue("WEBORDER_MANDANT", TextBoxMandant.Text)
         ShowMessageAndLog("Einstellung gespeichert. Bitte Upload durchführen!")
     End Sub
-    Private Sub TextBoxEmail_TextChanged(sender As Object, e As EventArgs) Handles TextBoxEmail.Validated
+    Private Sub TextBoxEmail_Validated(sender As Object, e As EventArgs) Handles TextBoxEmail.Validated
         FunctionsVars.SetVarValue("Firma_Email", TextBoxEmail.Text)
         ShowMessageAndLog("Einstellung gespeichert. Bitte Upload durchführen!")
     End Sub
-    Private Sub TextBoxBaseURL_TextChanged(sender As Object, e As EventArgs) Handles TextBoxBaseURL.Validated
+    Private Sub TextBoxBaseURL_Validated(sender As Object, e As EventArgs) Handles TextBoxBaseURL.Validated
         FunctionsVars.SetVarValue("WEBORDER_BASEURL", TextBoxBaseURL.Text)
         ShowMessageAndLog("Einstellung gespeichert. Bitte Upload durchführen!")
         LadeDaten()
@@ -480,7 +480,7 @@ Public Class FormExport
         End Try
     End Sub
 
-    Private Sub FormStart_Verlassen() Handles MyBase.Verlassen
+    Private Sub FormExport_Verlassen() Handles MyBase.Verlassen
         Try
             WindowState = FormWindowState.Minimized
         Catch ex As Exception
@@ -500,13 +500,13 @@ Public Class FormExport
 
     Private Sub ButtonLive_Click(sender As Object, e As EventArgs) Handles ButtonLive.Click
         TextBoxBaseURL.Text = BASE_URL_PRODUCTION
-        TextBoxBaseURL_TextChanged(Nothing, Nothing)
+        TextBoxBaseURL_Validated(Nothing, Nothing)
         LadeDaten()
     End Sub
 
     Private Sub ButtonTest_Click(sender As Object, e As EventArgs) Handles ButtonTest.Click
         TextBoxBaseURL.Text = BASE_URL_TEST
-        TextBoxBaseURL_TextChanged(Nothing, Nothing)
+        TextBoxBaseURL_Validated(Nothing, Nothing)
         LadeDaten()
     End Sub
 
