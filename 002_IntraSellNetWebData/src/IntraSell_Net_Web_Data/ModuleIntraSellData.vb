@@ -79,7 +79,7 @@ Public Module ModuleIntraSellData
             If File.Exists(FunctionsVars.VarValue("WEBORDER_LOGO_FILENAME")) Then
                 Dim media As WebOrderData.mediaRow = wd.media.NewmediaRow
                 media.Name = "WEBORDER_LOGO_FILENAME"
-                media.Base64 = ConvertFileToBase64(FunctionsVars.VarValue((media.Name)))
+                media.Base64 = ConvertFileToBase64(FunctionsVars.VarValue(media.Name))
                 ' ArtNr -1 marks the logo and background. Product images carry their article
                 ' number.
                 media.ArtNr = -1
@@ -91,7 +91,7 @@ Public Module ModuleIntraSellData
             If File.Exists(FunctionsVars.VarValue("WEBORDER_BACKGROUND_FILENAME")) Then
                 Dim media As WebOrderData.mediaRow = wd.media.NewmediaRow
                 media.Name = "WEBORDER_BACKGROUND_FILENAME"
-                media.Base64 = ConvertFileToBase64(FunctionsVars.VarValue((media.Name)))
+                media.Base64 = ConvertFileToBase64(FunctionsVars.VarValue(media.Name))
                 media.ArtNr = -1
                 wd.media.Rows.Add(media)
             End If
@@ -176,24 +176,22 @@ Public Module ModuleIntraSellData
     End Function
 
     Public Function ConvertFileToBase64(fileName As String) As String
-        Dim data = Convert.ToBase64String(File.ReadAllBytes(fileName))
-        Return data
+        Return Convert.ToBase64String(File.ReadAllBytes(fileName))
     End Function
 
     ''' <summary>
-    ''' Keeps the aspect ratio with the longer side at 640. The ratio uses a literal 640, and the
-    ''' only caller passes 640. Because Size takes width first, 1280x960 gives 640x480 and 960x1280
-    ''' gives 480x640.
+    ''' Keeps the aspect ratio with the longer side at maxSize: with 640, 1280x960 gives 640x480
+    ''' and 960x1280 gives 480x640.
     ''' </summary>
     Function ResizeImage(ByVal InputImage As Image, maxSize As Integer) As Image
-        Dim newHeight As Integer = maxSize
-        Dim newWidth As Double = (InputImage.Height * 640) / InputImage.Width
-        If newWidth > maxSize Then
-            Dim resizeFactor As Double = 640 / newWidth
-            newHeight = newHeight * resizeFactor
+        Dim newWidth As Integer = maxSize
+        Dim newHeight As Double = (InputImage.Height * maxSize) / InputImage.Width
+        If newHeight > maxSize Then
+            Dim resizeFactor As Double = maxSize / newHeight
             newWidth = newWidth * resizeFactor
+            newHeight = newHeight * resizeFactor
         End If
-        Return New Bitmap(InputImage, New Size(newHeight, newWidth))
+        Return New Bitmap(InputImage, New Size(newWidth, newHeight))
     End Function
 
     Public Function GetARTIKEL_BILDER_VERZEICHNIS() As String
