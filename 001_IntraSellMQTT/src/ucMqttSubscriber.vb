@@ -40,8 +40,6 @@ Public Class ucMqttSubscriber
     Public Sub Connect()
         Try
             WriteLog("MQTT Connect mandant " & _Mandant)
-            Dim appName = System.Reflection.Assembly.GetExecutingAssembly.GetName.Name
-
             client = CreateClient(_AppName, _Mandant, _Topic)
 
             If client IsNot Nothing Then

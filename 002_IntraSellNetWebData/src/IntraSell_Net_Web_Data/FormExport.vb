@@ -58,8 +58,7 @@ Public Class FormExport
             End If
 
         Catch ex As Exception
-            Dim text As String = "CheckAndShowVorgang Error " & ex.Message
-            IntraSell_Net_Base.ModuleLog.Log(text)
+            IntraSell_Net_Base.ModuleLog.Log("CheckAndShowVorgang Error " & ex.Message)
             LabelLastUIUpdate.Text = ex.Message
             LabelLastUIUpdate.ForeColor = Color.Red
         Finally
@@ -71,8 +70,7 @@ Public Class FormExport
             IntraSell_DLL.ModuleLog.Init("WebOrder.log")
             AddHandler IntraSell_DLL.ModuleLog.LogEvent, AddressOf PushLog
 
-            Dim text As String = "FormExport_Load START"
-            Log(text)
+            Log("FormExport_Load START")
 
             ParentBindingNavigator.Visible = False
 
@@ -100,8 +98,7 @@ Public Class FormExport
             UcMqttSubscriber1.Connect()
 
         Catch ex As Exception
-            Dim text As String = "FormExport_Load Error " & ex.Message
-            Log(text)
+            Log("FormExport_Load Error " & ex.Message)
 
             LabelMessages.Text = ex.Message
             LabelMessages.ForeColor = Color.Red
@@ -251,7 +248,7 @@ Public Class FormExport
                 Dim fi As New IO.FileInfo(datei)
                 Dim filename As String = fi.Name
                 If filename.StartsWith("layout") Then
-                    Dim upload As Boolean = service.UploadFile(FunctionsVars.VarValue("WEBORDER_MANDANT"), filename, IO.File.ReadAllText(datei))
+                    service.UploadFile(FunctionsVars.VarValue("WEBORDER_MANDANT"), filename, IO.File.ReadAllText(datei))
                     ShowMessageAndLog($"Layout {filename} erfolgreich upgeloadet!")
                 End If
             Next

@@ -33,7 +33,7 @@ Public Class ImportAuftragListener
                 If TypeOf cmd Is IntraSellVorgangInfoCommand Then
                     Dim cmdf = CType(cmd, IntraSell_Net_Base.IntraSellVorgangInfoCommand)
 
-                    Dim sql As String = "Select woher from buchVorgang where Nummer = " & SqlText(CType(cmd, IntraSellVorgangCommand).Nummer) & " and Typ=" & SqlText(CType(cmd, IntraSellVorgangCommand).Typ)
+                    Dim sql As String = "Select woher from buchVorgang where Nummer = " & SqlText(cmdf.Nummer) & " and Typ=" & SqlText(cmdf.Typ)
                     ' woher holds the order's origin. Only web shop orders carry the
                     ' "WebOrder:orderid:" prefix, so "WebOrder:orderid:4711" forwards 4711.
                     Dim orderRef As String = FunctionsVars.FirstRow(sql)
@@ -49,7 +49,7 @@ Public Class ImportAuftragListener
                 If TypeOf cmd Is IntraSellVorgangStatusCommand Then
                     Dim cmdf = CType(cmd, IntraSell_Net_Base.IntraSellVorgangStatusCommand)
 
-                    Dim sql As String = "Select woher from buchVorgang where Nummer = " & SqlText(CType(cmd, IntraSellVorgangCommand).Nummer) & " and Typ=" & SqlText(CType(cmd, IntraSellVorgangCommand).Typ)
+                    Dim sql As String = "Select woher from buchVorgang where Nummer = " & SqlText(cmdf.Nummer) & " and Typ=" & SqlText(cmdf.Typ)
                     Dim orderRef As String = FunctionsVars.FirstRow(sql)
 
                     If orderRef IsNot Nothing Then
@@ -65,8 +65,7 @@ Public Class ImportAuftragListener
             End If
         Catch ex As Exception
             ' Errors are logged, not rethrown, so the command's sender never sees a failed lookup.
-            Dim msg = "CommandRequestHandler Fehler :" & ex.Message
-            Log(msg)
+            Log("CommandRequestHandler Fehler :" & ex.Message)
         End Try
 
     End Sub
@@ -82,8 +81,7 @@ Public Class ImportAuftragListener
     ''' <param name="info">status to be used as eta to prepare</param>
     Public Sub SendOrderStatus(orderID As String, info As String)
         Try
-            Dim msg = "SendOrderStatus orderID :" & orderID & " Info: " & info
-            Log(msg)
+            Log("SendOrderStatus orderID :" & orderID & " Info: " & info)
 
             ' Bestätigen und in wieviel Minuten abholbereit!
             Dim minutes As Int16 = 0
@@ -99,8 +97,7 @@ Public Class ImportAuftragListener
             ' Failures are only logged and are not retried.
             ModuleService.GetClient().ConfirmOrder(FunctionsVars.VarValue("WEBORDER_MANDANT"), orderID, info)
         Catch ex As Exception
-            Dim msg = "SendOrderStatus Fehler :" & ex.Message
-            Log(msg)
+            Log("SendOrderStatus Fehler :" & ex.Message)
         End Try
     End Sub
 

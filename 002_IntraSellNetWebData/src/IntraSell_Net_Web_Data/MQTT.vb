@@ -18,8 +18,7 @@ Module MQTT
     Public Function CreateClient(mandant As String, topic As String) As MqttClient
         Try
             Log("MQTT CreateClient " & MQTT_BROKER_ADDRESS & ", Topic " & topic)
-            Dim client As MqttClient
-            client = New MqttClient(MQTT_BROKER_ADDRESS)
+            Dim client As New MqttClient(MQTT_BROKER_ADDRESS)
             ' The GUID keeps client IDs unique, so two instances for the same mandant do not take
             ' over each other's broker session.
             Dim clientId As String = "IntraSell_WebOrder_Client_" + mandant + "_" + Guid.NewGuid.ToString

@@ -10,16 +10,14 @@ Module ModuleService
         ' WEBORDER_BASEURL ends in "/", as both constants do. For example, base "X/" gives
         ' "X/API/ServiceWebOrder.asmx".
         Dim urlString As String = VarValue("WEBORDER_BASEURL") & "API/ServiceWebOrder.asmx"
-        Dim endpoint As EndpointAddress = New EndpointAddress(urlString)
-        Return endpoint
+        Return New EndpointAddress(urlString)
     End Function
 
     Public Function GetClient() As ServiceWebOrders.ServiceWebOrderSoapClient
         ' The binding and endpoint are built in code, so the address comes from WEBORDER_BASEURL.
         Dim binding As System.ServiceModel.BasicHttpBinding = New System.ServiceModel.BasicHttpBinding()
         Dim endpoint As System.ServiceModel.EndpointAddress = GetEndPoint()
-        Dim svc As ServiceWebOrders.ServiceWebOrderSoapClient = New ServiceWebOrders.ServiceWebOrderSoapClient(binding, endpoint)
-        Return svc
+        Return New ServiceWebOrders.ServiceWebOrderSoapClient(binding, endpoint)
     End Function
 
 End Module
