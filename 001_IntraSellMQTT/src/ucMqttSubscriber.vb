@@ -124,4 +124,3 @@ Public Class ucMqttSubscriber
         End Try
     End Sub
 End Class
-#Const DEBUG = 1

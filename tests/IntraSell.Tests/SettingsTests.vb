@@ -1,7 +1,7 @@
 Imports IntraSell_Net_Base
 
 ''' <summary>
-''' Jobs of the tab Einstellungen and of the window: fields, Live/Test, Aktiv, close button, Log tab.
+''' The tab Einstellungen and the window: fields, Live/Test, Aktiv, close button, Log tab.
 ''' </summary>
 <Collection("App")>
 Public Class SettingsTests
