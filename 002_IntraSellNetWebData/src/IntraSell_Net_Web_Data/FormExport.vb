@@ -32,7 +32,7 @@ Public Class FormExport
 
             ' ListPopUps is shared. Only the front entry is taken here.
             If ListPopUps.Count > 0 Then
-                Dim x = ListPopUps(0)
+                Dim vorgang = ListPopUps(0)
                 Dim typ As String = "WebOrder"
 
                 Dim bild As Image = PictureBoxLogo.Image
@@ -40,16 +40,16 @@ Public Class FormExport
                 ' If the Zustellzeit lookup fails, the pop-up still shows, with an empty time
                 ' after the transport method.
                 Try
-                    zustellzeit = isell.vorgang.GetVorgangEigenschaft(x.Typ, x.Nummer, "Zustellzeit")
+                    zustellzeit = isell.vorgang.GetVorgangEigenschaft(vorgang.Typ, vorgang.Nummer, "Zustellzeit")
                 Catch ex As Exception
                 End Try
 
                 ' Orders with TransportMethode "Kellner" get no pop-up, but they are still removed
                 ' from the queue below.
-                Dim noModal = Not (x.TransportMethode = "Kellner")
+                Dim noModal = Not (vorgang.TransportMethode = "Kellner")
                 If noModal Then
                     Dim popup As New PopUp
-                    popup.ShowPopUp2(typ, x.Woher, x.Typ, x.Nummer, $"{x.TransportMethode} {zustellzeit}", bild, noModal)
+                    popup.ShowPopUp2(typ, vorgang.Woher, vorgang.Typ, vorgang.Nummer, $"{vorgang.TransportMethode} {zustellzeit}", bild, noModal)
                 End If
                 ' The entry is removed only after ShowPopUp2 returns. If it throws, the Catch
                 ' skips this line and the same entry is tried again next tick.

@@ -64,14 +64,14 @@ Public Class ucMqttSubscriber
     ''' </summary>
     Private Sub GotNewCommand(sender As Object, msg As MqttMsgPublishEventArgs)
         Try
-            Dim m = Encoding.UTF8.GetString(msg.Message, 0, msg.Message.Length)
+            Dim command = Encoding.UTF8.GetString(msg.Message, 0, msg.Message.Length)
             Me.Invoke(Sub()
-                          LabelMessage.Text = m
+                          LabelMessage.Text = command
                           BackColor = Color.Green
                       End Sub)
             ' Handlers run on a separate thread so they do not block message receipt. They must
             ' marshal their own UI work.
-            Dim t As Threading.Thread = New Threading.Thread(Sub() RaiseEvent NewCommandDetected(m))
+            Dim t As Threading.Thread = New Threading.Thread(Sub() RaiseEvent NewCommandDetected(command))
             t.Start()
         Catch ex As Exception
             HandleAppError(ex)
